@@ -282,6 +282,21 @@ Public Class DMViewDocs
         ShowSourceDoc(vbrancode, vtrantype, vvochno)
     End Sub
 
+    ''' <summary>
+    ''' Opens the archived file of a document (DMMast.docname) with the desktop's opener.
+    ''' </summary>
+    Private Sub ShowSourceDoc(ByVal bran_code As Decimal, ByVal voch_type As String, ByVal voch_no As String)
+        Dim dtbs As DataTable, mdocname As String = ""
+        mQuery = "select docname from DMMast where brancode=@p0 and vochtype=@p1 and vochno=@p2"
+        dtbs = GetData(dsnCompType, dsnCompStr, mQuery, bran_code, voch_type, voch_no)
+        If dtbs.Rows.Count > 0 Then mdocname = Trim(IIf(IsDBNull(dtbs.Rows(0)("docname")), "", dtbs.Rows(0)("docname")))
+        If Len(mdocname) = 0 Or Not File.Exists(mdocname) Then
+            MsgBox("Document not found! " & mdocname)
+            Exit Sub
+        End If
+        Process.Start(mdocname)
+    End Sub
+
     Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView1.DoubleClick
     End Sub
 

@@ -294,7 +294,12 @@ Public Class DMViewDocs
             MsgBox("Document not found! " & mdocname)
             Exit Sub
         End If
-        Process.Start(mdocname)
+        ' The desktop's opener: Windows opens a file by its type; elsewhere xdg-open does.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Process.Start(mdocname)
+        Else
+            Process.Start("xdg-open", """" & mdocname & """")
+        End If
     End Sub
 
     Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView1.DoubleClick

@@ -211,9 +211,9 @@ Public Class DMViewDocs
             nDays = nDays + 1
 
             If nDays > sReportLimitDays Then
-                ' The range is reset to a 30-day window starting at the limit, and the report does
-                ' not run until the user clicks again.
-                mdatefm = Now.AddDays(sReportLimitDays * -1)
+                ' The range is reset to a 30-day window starting at the earliest day that the check
+                ' accepts, and the report does not run until the user clicks again.
+                mdatefm = Now.AddDays((sReportLimitDays - 1) * -1)
                 mdateto = mdatefm.AddDays(30)
                 MsgBox("Please dont use date beyond { " & Format(mdatefm, sDTDefaultFMT) & " } ")
                 datefm.Value = mdatefm
@@ -229,9 +229,9 @@ Public Class DMViewDocs
         Dim mgr As Object
         For Each mgr In BranchList.CheckedItems
             If Len(Trim(sbranlist)) Then sbranlist = sbranlist & ","
-            ' Only the first character of each item is used. Checked "1 - Main" and "3 - East"
-            ' give "1,3".
-            sbranlist = sbranlist & Strings.Left(UCase(mgr.ToString), 1)
+            ' Each item's branch code, the number before " - ", is used. Checked "1 - Main" and
+            ' "12 - North" give "1,12".
+            sbranlist = sbranlist & Val(mgr.ToString)
         Next
 
         If Len(Trim(sbranlist)) <= 0 Then
@@ -332,9 +332,8 @@ Public Class DMViewDocs
         For n = 0 To BranchList.Items.Count - 1
 
             BranchList.SelectedItem = n
-            ' Uses the same one-character rule as the query. A first character that is not a digit
-            ' gives Val 0.
-            If Val(Strings.Left(UCase(BranchList.Items(n).ToString), 1)) = sBranCode Then
+            ' Uses the same rule as the query: the item's branch code, the number before " - ".
+            If Val(BranchList.Items(n).ToString) = sBranCode Then
                 BranchList.SetItemCheckState(n, CheckState.Checked)
             Else
                 BranchList.SetItemCheckState(n, CheckState.Unchecked)

@@ -8,6 +8,7 @@ port=${DMTEST_PORT:-3399}
 trap 'mariadb-admin --socket="$work/db.sock" -uroot shutdown 2>/dev/null || true; rm -rf "$work"' EXIT
 
 dotnet build tests/Tests.vbproj -c Release -nologo -v q
+dotnet build stubs/Menu/Menu.vbproj -c Release -nologo -v q
 
 mariadb-install-db --no-defaults --datadir="$work/data" --user="$(id -un)" >/dev/null
 mariadbd --no-defaults --datadir="$work/data" --socket="$work/db.sock" --port="$port" \

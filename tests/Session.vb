@@ -3,6 +3,7 @@
 ''' drive the screen.
 ''' </summary>
 Module Session
+    Dim mQuery As String
 #Region "Data"
     Public Sub Exec(ByVal m_query As String, ByVal ParamArray m_params() As Object)
         GetData("MYSQL", Environment.GetEnvironmentVariable("DMTEST_DSN"), m_query, m_params)
@@ -16,7 +17,6 @@ Module Session
         mQuery = "insert into DMMast (brancode, vochtype, vochno, vochdate, remarks, docname, iscancel) values (@p0, 'JV', @p1, @p2, '', @p3, @p4)"
         Exec(mQuery, bran_code, voch_no, voch_date, doc_name, is_cancel)
     End Sub
-    Dim mQuery As String
 #End Region
 
 #Region "Screen"

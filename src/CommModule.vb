@@ -95,7 +95,7 @@ Module CommModule
         If UCase(m_string).Contains(UCase(m_elementfm)) Then
             position = 0 : position = m_string.ToUpper.IndexOf(UCase(m_elementfm))
             position = position + Len(m_elementfm) + 1
-            position1 = 0 : position1 = m_string.ToUpper.IndexOf(UCase(m_elementto))
+            position1 = 0 : position1 = m_string.ToUpper.IndexOf(UCase(m_elementto), CInt(position) - 1)
             length = (position1 - position) + 1
             If position1 >= position Then
                 m_element = "" : m_element = Mid(m_string, position, length)

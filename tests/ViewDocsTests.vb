@@ -108,6 +108,11 @@ Public Class ViewDocsTests
     End Sub
 
     <Fact>
+    Public Sub GetElementLooksForTheEndMarkerAfterTheStart()
+        Assert.Equal("East", GetElement("<a>Main</a><b>East</b>", "<b>", "</"))
+    End Sub
+
+    <Fact>
     Public Sub CloseClosesTheScreen()
         Dim frm = Start("admin", "S", 1, "1111")
         frm.cmdExt.PerformClick()

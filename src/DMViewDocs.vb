@@ -48,7 +48,7 @@ Public Class DMViewDocs
     ''' Sets the title and print rights, restores the last used dates, and fills the branch list
     ''' with the user's own branch checked.
     ''' </summary>
-    Private Sub GLTranlist_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DMViewDocs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dtab As DataTable
         Dim mvers As String = ""
 
@@ -305,7 +305,7 @@ Public Class DMViewDocs
     Private Sub DataGridView1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView1.DoubleClick
     End Sub
 
-    Private Sub GLTranlist_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+    Private Sub DMViewDocs_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -67,7 +67,7 @@ Module CommModule
     End Function
 #End Region
 
-#Region "Paramaters"
+#Region "Parameters"
     Sub PickTodayDate()
         sTodayDate = Now
     End Sub
@@ -77,7 +77,7 @@ Module CommModule
         Dim i As Integer
         dtprops = GetData(dsnCompType, dsnCompStr, "select * from adconfig")
         For i = 0 To dtprops.Rows.Count - 1
-            If Convert.ToDouble(bran_code) = Val(dtprops.Rows(i)("brancode")) And UCase(prop_name) = dtprops.Rows(i)("propname") Then
+            If bran_code = Val(dtprops.Rows(i)("brancode")) And UCase(prop_name) = dtprops.Rows(i)("propname") Then
                 props = dtprops.Rows(i)("propvalue")
                 Exit For
             End If

@@ -29,7 +29,7 @@ Public Class DMViewDocs
 
         Select Case WParam
             Case Keys.Enter
-                Dim sActiveCtrl As String = ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Dim sActiveCtrl As String = ActiveControl.GetType.Name.Trim.ToUpper
                 If sActiveCtrl = "TextBox".ToUpper Then
                     SendKeys.Send("{tab}")
                     Return True
@@ -251,7 +251,6 @@ Public Class DMViewDocs
 
         mQuery = mQuery & "order by a.vochdate,a.brancode,a.vochtype,a.vochno "
 
-        dtTable = New DataTable("RptTable")
         dtTable = GetDataSeq(dsnCompType, dsnCompStr, mQuery)
 
         SetupGridView()
